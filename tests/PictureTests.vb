@@ -1,5 +1,3 @@
-Imports CamBamPrintV3200
-
 ' The picture options that Form2's bits choose, each with its box on and off.
 Public Class PictureTests
 

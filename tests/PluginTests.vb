@@ -1,5 +1,3 @@
-Imports CamBamPrintV3200
-
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ' Drives the plug-in as the host does: InitPlugin, the menu item's click, then Form2's buttons.
@@ -57,8 +55,11 @@ Public Class PluginTests
         Return Output("lpstat", "-W all -o").Select(Function(line) CInt(line.Split(" "c)(0).Split("-"c).Last())).DefaultIfEmpty(0).Max()
     End Function
 
-    ' Waits for the PDF printer's file of the job and gives the size of the one picture on its page.
-    Private Function PrintedPicture(ByVal job As Integer) As Size
+    ' Waits for the PDF printer's file of the job after the one given and gives the size of the one
+    ' picture on its page.
+    Private Function PrintedPicture(ByVal before As Integer) As Size
+        Dim job As Integer = LastJob()
+        Assert.True(job > before)
         Dim rows As String() = {}
         For i As Integer = 1 To 100
             Dim pdf As String = Directory.GetFiles(pdfs, "*job_" & job & ".pdf").FirstOrDefault()
@@ -102,17 +103,17 @@ Public Class PluginTests
 
     <Fact>
     Public Sub FullScreenIsPrinted()
+        Dim before As Integer = LastJob()
         Run({"All", "FixColor_select", "Rotate_select"}, "Proceed_Button")
         ' The 1280 x 1024 screen is turned to fit the portrait page.
-        Assert.Equal(New Size(1024, 1280), PrintedPicture(LastJob()))
+        Assert.Equal(New Size(1024, 1280), PrintedPicture(before))
     End Sub
 
     <Fact>
     Public Sub SelectedAreaIsCutAndPrinted()
         Dim before As Integer = LastJob()
         Run({"Area"}, "Proceed_Button", "mousemove 300 250 mousedown 1 sleep 0.3 mousemove 200 200 sleep 0.3 mousemove 100 100 sleep 0.3 mouseup 1")
-        Assert.True(LastJob() > before)
-        Assert.Equal(New Size(200, 150), PrintedPicture(LastJob()))
+        Assert.Equal(New Size(200, 150), PrintedPicture(before))
     End Sub
 
     <Fact>
