@@ -75,7 +75,7 @@ Public Class Form2
 
 
     Private Sub Proceed_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Proceed_Button.Click
-        Dim outreader As TextWriter
+        Dim outwriter As TextWriter
         Dim outValue As Integer = 0
         Dim fsAppend As Boolean = False
 
@@ -92,10 +92,10 @@ Public Class Form2
 
         Try
             ' Overwrite, not append, because only the first line is read back.
-            outreader = New StreamWriter(cbsyspath, fsAppend)
+            outwriter = New StreamWriter(cbsyspath, fsAppend)
             ' Str puts a space before positive numbers, which Convert.ToInt32 accepts.
-            outreader.WriteLine(Str(outValue))
-            outreader.Close()
+            outwriter.WriteLine(Str(outValue))
+            outwriter.Close()
         Catch ex As Exception
             CamBam.ThisApplication.MsgBox("writing config file failed")
         End Try
