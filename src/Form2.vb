@@ -77,7 +77,6 @@ Public Class Form2
     Private Sub Proceed_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Proceed_Button.Click
         Dim outwriter As TextWriter
         Dim outValue As Integer = 0
-        Dim fsAppend As Boolean = False
 
 
         If All.Checked Then outValue = outValue + 32
@@ -92,7 +91,7 @@ Public Class Form2
 
         Try
             ' Overwrite, not append, because only the first line is read back.
-            outwriter = New StreamWriter(cbsyspath, fsAppend)
+            outwriter = New StreamWriter(cbsyspath, False)
             ' Str puts a space before positive numbers, which Convert.ToInt32 accepts.
             outwriter.WriteLine(Str(outValue))
             outwriter.Close()
@@ -104,8 +103,7 @@ Public Class Form2
 
     Private Sub cancel_button_click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cancel_button.Click
         ' 16 is outside mask 47, so it never comes from the file and marks a cancel.
-        Dim outValue As Integer = 16
-        Me.Tag = outValue
+        Me.Tag = 16
         Me.Close()
     End Sub
 
